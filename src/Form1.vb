@@ -42,14 +42,19 @@ Public Class Form1
 
 		' System .NET Framework directory -- Watch for FX updates
 		m_fxPath = Environment.SystemDirectory
-		' From SystemDirectory, drop the last folder, append the framework folder, then drop the
-		' revision. For example, C:\Windows\System32 with version 4.0.30319.42000 becomes
-		' C:\Windows\microsoft.net\framework\v4.0.30319.
-		Dim index As Integer = m_fxPath.LastIndexOf("\")
-		m_fxPath = m_fxPath.Substring(0, index) + "\microsoft.net\framework\v"
-		m_fxPath += Environment.Version.ToString()
-		index = m_fxPath.LastIndexOf(".")
-		m_fxPath = m_fxPath.Substring(0, index)
+		If m_fxPath = "" Then
+			' No system directory (Mono on Linux): the runtime's own folder holds the framework.
+			m_fxPath = System.Runtime.InteropServices.RuntimeEnvironment.GetRuntimeDirectory()
+		Else
+			' From SystemDirectory, drop the last folder, append the framework folder, then drop the
+			' revision. For example, C:\Windows\System32 with version 4.0.30319.42000 becomes
+			' C:\Windows\microsoft.net\framework\v4.0.30319.
+			Dim index As Integer = m_fxPath.LastIndexOf("\")
+			m_fxPath = m_fxPath.Substring(0, index) + "\microsoft.net\framework\v"
+			m_fxPath += Environment.Version.ToString()
+			index = m_fxPath.LastIndexOf(".")
+			m_fxPath = m_fxPath.Substring(0, index)
+		End If
 
 		m_fxPathWatcher = New FileSystemWatcher(m_fxPath, "*.exe")
 		m_fxPathWatcher.IncludeSubdirectories = True
@@ -122,6 +127,8 @@ Public Class Form1
 
 		' An XmlSerializer object designed to work just with Employee
 		Dim xmlSer As New XmlSerializer(GetType(Employee))
+		' The window has no place for the XML: the file events are the result.
+		xmlSer.Serialize(New StringWriter(), emp)
 	End Sub
 
 	Private Sub ButtonClear_Click(sender As Object, e As EventArgs) Handles ButtonClear.Click
