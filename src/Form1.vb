@@ -37,6 +37,8 @@ Public Class Form1
 		m_tempPathWatcher.IncludeSubdirectories = True
 		' Only name changes are reported, so Created and Deleted fire but content writes do not.
 		m_tempPathWatcher.NotifyFilter = NotifyFilters.FileName
+		' Events are raised on the form's thread, so rows from both watchers never race on the list.
+		m_tempPathWatcher.SynchronizingObject = Me
 		AddHandler m_tempPathWatcher.Created, AddressOf FileCreated
 		AddHandler m_tempPathWatcher.Deleted, AddressOf FileDeleted
 
@@ -60,6 +62,7 @@ Public Class Form1
 		m_fxPathWatcher.IncludeSubdirectories = True
 		' Only last-access updates are reported, so Changed here means an .exe was accessed.
 		m_fxPathWatcher.NotifyFilter = NotifyFilters.LastAccess
+		m_fxPathWatcher.SynchronizingObject = Me
 		AddHandler m_fxPathWatcher.Changed, AddressOf FileChanged
 	End Sub
 
