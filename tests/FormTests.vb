@@ -1,5 +1,5 @@
 ' Drives the window the program starts with, as a user does: clicks its buttons and waits for the
-' rows that the watchers add from their own threads.
+' rows that the watchers add as their events arrive.
 Public Class FormTests
 	Implements IDisposable
 
@@ -13,6 +13,8 @@ Public Class FormTests
 		Dim flags As Reflection.BindingFlags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
 		app.GetMethod("OnCreateMainForm", flags).Invoke(started, Nothing)
 		f = app.GetProperty("MainForm", flags).GetValue(started)
+		' Using a control off the form's thread throws, so a row added from a pool thread fails.
+		Control.CheckForIllegalCrossThreadCalls = True
 		f.Show()
 	End Sub
 
