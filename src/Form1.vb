@@ -31,7 +31,7 @@ Public Class Form1
 	Dim m_fxPathWatcher As FileSystemWatcher
 
 	Private Sub Form1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-		' System temporary directory -- Watch for C.S./IL source code
+		' System temporary directory -- Watch for C#/IL source code
 		m_tempPath = System.IO.Path.GetTempPath()
 		m_tempPathWatcher = New FileSystemWatcher(m_tempPath, "*.*")
 		m_tempPathWatcher.IncludeSubdirectories = True
